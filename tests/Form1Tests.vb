@@ -1,5 +1,3 @@
-Imports System.Reflection
-Imports System.Threading
 Imports CoreAudioApi
 Imports WindowsApplication1
 Imports Xunit
