@@ -42,6 +42,7 @@ Public Class Form1
         ' The 0.0–1.0 scalar maps onto the 0–100 slider, so 0.42 gives 42. Setting Value in code
         ' raises no Scroll event, so nothing is written back to the device.
         tbvalue.Value = data.MasterVolume * 100
+        lbvalue.Text = tbvalue.Value
     End Sub
 
     Private Sub change_value(sender As Object, e As EventArgs) Handles tbvalue.Scroll

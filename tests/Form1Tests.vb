@@ -53,11 +53,12 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub SliderFollowsAChangeMadeElsewhere()
+    Public Sub SliderAndLabelFollowAChangeMadeElsewhere()
         device.AudioEndpointVolume.MasterVolumeLevelScalar = 1
         ShowOnOwnThread()
         device.AudioEndpointVolume.MasterVolumeLevelScalar = 0.7F
         Assert.Equal(70, Find(Of TrackBar)("tbvalue").Value)
+        Assert.Equal("70", Find(Of Label)("lbvalue").Text)
     End Sub
 
     <Fact>
